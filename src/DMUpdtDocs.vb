@@ -626,7 +626,7 @@ Public Class DMUpdtDocs
                 My.Computer.FileSystem.CreateDirectory(sStartupPath & "\documents")
             End If
             For i2 As Integer = Len(strFilePath) To 1 Step -1
-                If Mid(strFilePath, i2, 1) = "\" Then
+                If Mid(strFilePath, i2, 1) = IO.Path.DirectorySeparatorChar Then
                     Exit For
                 End If
                 strDocname = Mid(strFilePath, i2, 1) & strDocname
