@@ -391,8 +391,13 @@ Public Class DMUpdtDocs
         End If
     End Sub
     Public Overloads Function InsertUpdateData(ByVal cmd As SqlClient.SqlCommand) As Boolean
-
-
+        Dim aParams As New List(Of Object)
+        For Each prm As SqlClient.SqlParameter In cmd.Parameters
+            aParams.Add(prm.ParameterName)
+            aParams.Add(prm.Value)
+        Next
+        sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, cmd.CommandText, aParams.ToArray)
+        Return Len(Trim(sErrMessage)) <= 0
     End Function
 
     Private Sub cmdrev_Click(sender As Object, e As EventArgs) Handles cmdRev.Click
