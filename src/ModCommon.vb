@@ -44,7 +44,7 @@ Public Module ModCommon
         For i As Integer = 0 To UBound(aParams) - 1 Step 2
             Dim prm As DbParameter = cmd.CreateParameter
             prm.ParameterName = aParams(i)
-            prm.Value = IIf(aParams(i + 1) Is Nothing, DBNull.Value, aParams(i + 1))
+            prm.Value = aParams(i + 1)
             cmd.Parameters.Add(prm)
         Next
         cn.Open()
