@@ -184,7 +184,7 @@ Public Class DMUpdtDocs
                     mQuery = "Select * from DMMast where vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' and brancode=" & Val(brancode.Text) & " "
                     Dim rs1 As DataTable = GetData(dsnCompType, dsnCompStr, mQuery)
                     If rs1.Rows.Count >= 1 Then
-                        isCancel.Visible = IIf(IsDBNull(rs1.Rows(0)("iscancel")) = True, False, IIf(rs1.Rows(0)("iscancel") <= 0, False, True))
+                        isCancel.Visible = If(IsDBNull(rs1.Rows(0)("iscancel")) = True, False, IIf(rs1.Rows(0)("iscancel") <= 0, False, True))
                         vochno.Text = IIf(IsDBNull(rs1.Rows(0)("vochno")) = True, "", rs1.Rows(0)("vochno"))
                         vochdate.Value = Format(rs1.Rows(0)("vochdate"), sDtQuery).ToString
                         remarks.Text = IIf(IsDBNull(rs1.Rows(0)("remarks")) = True, "", rs1.Rows(0)("remarks"))
@@ -283,7 +283,7 @@ Public Class DMUpdtDocs
         mQuery = "Update DMMast set "
         mQuery = mQuery & "iscancel=1,"
         mQuery = mQuery & "cancuser='" & sUserId & "',"
-        mQuery = mQuery & "cancdttm='" & Format(Now(), "yyyy/MM/dd hh:mm") & "' "
+        mQuery = mQuery & "cancdttm='" & Format(Now(), "yyyy/MM/dd HH:mm") & "' "
         mQuery = mQuery & "Where vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' and brancode=" & Val(brancode.Text) & " "
 
         mErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
@@ -333,7 +333,7 @@ Public Class DMUpdtDocs
             mQuery = mQuery & "entruser,entrdttm) "
             mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" & vochtype.Text & "',"
             mQuery = mQuery & "'" & vochno.Text & "',"
-            mQuery = mQuery & "0,'','','" & sUserId & "','" & Format(Now(), "yyyy/MM/dd hh:mm") & "'"
+            mQuery = mQuery & "0,'','','" & sUserId & "','" & Format(Now(), "yyyy/MM/dd HH:mm") & "'"
             mQuery = mQuery & ")"
 
             mErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
@@ -351,7 +351,7 @@ Public Class DMUpdtDocs
             mQuery = mQuery & "docname='" & UCase(Trim(Replace(docname.Text, "'", "''"))) & "',"
             mQuery = mQuery & "iscancel=0,cancuser='',cancdttm='',"
             mQuery = mQuery & "updtuser='" & sUserId & "',"
-            mQuery = mQuery & "updtdttm='" & Format(Now(), "yyyy/MM/dd hh:mm") & "' "
+            mQuery = mQuery & "updtdttm='" & Format(Now(), "yyyy/MM/dd HH:mm") & "' "
             mQuery = mQuery & "where vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' and brancode=" & Val(brancode.Text) & " "
 
             mErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
@@ -614,13 +614,15 @@ Public Class DMUpdtDocs
 
         strFilePath = ""
 
-        With New OpenFileDialog
-            .InitialDirectory = Trim(strFilePath)
-            .CheckFileExists = False
-            .CheckPathExists = True
-            If .ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
-            strFilePath = .FileName
-        End With
+        Using dlgFile As New OpenFileDialog
+            With dlgFile
+                .InitialDirectory = Trim(strFilePath)
+                .CheckFileExists = False
+                .CheckPathExists = True
+                If .ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+                strFilePath = .FileName
+            End With
+        End Using
 
         On Error GoTo 0
 
