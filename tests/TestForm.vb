@@ -85,6 +85,26 @@ Module TestForm
         GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(0, iRow)})
     End Sub
 
+    'runs act with the local clock at 15:xx (a time zone chosen for it) and returns that clock's time after it
+    Public Function InTheAfternoon(ByVal act As Action) As Date
+        Dim sZone As String = Environment.GetEnvironmentVariable("TZ")
+        Dim iOffset As Integer = (15 - Date.UtcNow.Hour + 33) Mod 24 - 9
+        Environment.SetEnvironmentVariable("TZ", "Etc/GMT" & If(iOffset > 0, "-", "+") & Math.Abs(iOffset))
+        TimeZoneInfo.ClearCachedData()
+        Try
+            act()
+            Return Now
+        Finally
+            Environment.SetEnvironmentVariable("TZ", sZone)
+            TimeZoneInfo.ClearCachedData()
+        End Try
+    End Function
+
+    'a stored "yyyy/MM/dd HH:mm" time lies in the two minutes up to dAt
+    Public Sub AssertStoredAt(ByVal stored As Object, ByVal dAt As Date)
+        Assert.InRange(Date.ParseExact(stored, "yyyy/MM/dd HH:mm", Nothing), dAt.AddMinutes(-2), dAt)
+    End Sub
+
     Private Function FindAll(Of T As Control)(ByVal parent As Control) As List(Of T)
         Dim found As New List(Of T)
         For Each c As Control In parent.Controls
