@@ -58,7 +58,7 @@ Public Class DMUpdtDocs
         Return eventFired
     End Function
 
-    Private Sub OEUpdtDC_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub DMUpdtDocs_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim cCurrVersion As String = ""
         Dim cVerFile As String
 
