@@ -100,14 +100,14 @@ Public Class DMUpdtDocs
             End If
             cmdSwBranch.Text = lngBrancode & " - " & strBranName
         Else
-            Dim lngBrancode2 As Integer = Val(brancode.Text)
-            Dim strBranName2 As String = ""
-            Dim linkbranch2 As DataTable = GetADBranches(brancode.Text)
-            If linkbranch2.Rows.Count > 0 Then
-                If IsDBNull(linkbranch2.Rows(0)("brandesc")) Then Else strBranName2 = Trim(linkbranch2.Rows(0)("brandesc"))
+            Dim lngBrancode As Integer = Val(brancode.Text)
+            Dim strBranName As String = ""
+            Dim linkbranch As DataTable = GetADBranches(brancode.Text)
+            If linkbranch.Rows.Count > 0 Then
+                If IsDBNull(linkbranch.Rows(0)("brandesc")) Then Else strBranName = Trim(linkbranch.Rows(0)("brandesc"))
             End If
 
-            cmdSwBranch.Text = lngBrancode2 & " - " & strBranName2
+            cmdSwBranch.Text = lngBrancode & " - " & strBranName
             RefrRows()
         End If
         Dim adset As DataTable
