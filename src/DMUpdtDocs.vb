@@ -26,7 +26,7 @@ Public Class DMUpdtDocs
         Dim eventFired As Boolean
         Select Case CType(msg.WParam.ToInt32(), System.Windows.Forms.Keys)
             Case Windows.Forms.Keys.Enter
-                Select Case Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Select Case Me.ActiveControl.GetType.Name.Trim.ToUpper
                     Case Is = "NumericUpDown".ToUpper
                         System.Windows.Forms.SendKeys.Send("{tab}")
                         eventFired = True
@@ -65,8 +65,7 @@ Public Class DMUpdtDocs
         cVerFile = Me.GetType.Assembly.GetName.Name
         cVerFile = cVerFile & ".dll"
         If System.IO.File.Exists(sComponentPath & "\" & cVerFile) Then
-            Dim ciFoVi As Object = FileVersionInfo.GetVersionInfo(sComponentPath & "\" & cVerFile)
-            cCurrVersion = ciFoVi.FileVersion.ToString
+            cCurrVersion = FileVersionInfo.GetVersionInfo(sComponentPath & "\" & cVerFile).FileVersion
         End If
         Me.Text = sMenudesc & " @ " & sCompName & " (" & sUserId & ") Rel. " & cCurrVersion
 
@@ -186,7 +185,7 @@ Public Class DMUpdtDocs
                     If rs1.Rows.Count >= 1 Then
                         isCancel.Visible = If(IsDBNull(rs1.Rows(0)("iscancel")) = True, False, IIf(rs1.Rows(0)("iscancel") <= 0, False, True))
                         vochno.Text = IIf(IsDBNull(rs1.Rows(0)("vochno")) = True, "", rs1.Rows(0)("vochno"))
-                        vochdate.Value = Format(rs1.Rows(0)("vochdate"), sDtQuery).ToString
+                        vochdate.Value = Format(rs1.Rows(0)("vochdate"), sDtQuery)
                         remarks.Text = IIf(IsDBNull(rs1.Rows(0)("remarks")) = True, "", rs1.Rows(0)("remarks"))
                         docname.Text = IIf(IsDBNull(rs1.Rows(0)("docname")) = True, "", rs1.Rows(0)("docname"))
                     End If
@@ -346,7 +345,7 @@ Public Class DMUpdtDocs
         End If
         If Len(Trim(mErrMessage)) <= 0 Then
             mQuery = "Update DMMast Set "
-            mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd").ToString & "',"
+            mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
             mQuery = mQuery & "remarks='" & UCase(Trim(Replace(remarks.Text, "'", ""))) & "',"
             mQuery = mQuery & "docname='" & UCase(Trim(Replace(docname.Text, "'", "''"))) & "',"
             mQuery = mQuery & "iscancel=0,cancuser='',cancdttm='',"
