@@ -20,7 +20,7 @@ Module TestForm
 
     Public Function Doc(ByVal lBranch As Integer, ByVal sVochno As String) As DataRow
         Dim dt As DataTable = GetData(dsnCompType, dsnCompStr, "select * from DMMast where brancode=@b and vochtype='DM' and vochno=@n", "@b", lBranch, "@n", sVochno)
-        Return IIf(dt.Rows.Count > 0, dt.Rows(0), Nothing)
+        Return If(dt.Rows.Count > 0, dt.Rows(0), Nothing)
     End Function
 
     Public Function OpenForm(Optional ByVal sRights As String = "1111", Optional ByVal sBranch As String = "", Optional ByVal sDocNo As String = "") As DMUpdtDocs
